@@ -238,7 +238,7 @@ Partial Public Class POSUpdtSLSBAR
             ' there breaks these lines.
             .Columns("itemcodefmt").Width = 60
             .Columns("description").Width = 300
-            .Columns("Unit").Width = 60
+            .Columns("unit").Width = 60
             .Columns("rate").Width = 60
             .Columns("rate").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             .Columns("stockpos").Width = 60

@@ -6,16 +6,6 @@ Imports System.Math
 Partial Public Class POSUpdtSLSBAR
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Nothing and DBNull become an empty string. Backslashes are doubled because MySQL reads a
-    ''' backslash as an escape inside a quoted literal. Single quotes are doubled so the value stays
-    ''' inside its literal.
-    ''' </summary>
-    Private Function SqlText(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then Return ""
-        Return CStr(value).Replace("\", "\\").Replace("'", "''")
-    End Function
-
     Private Sub cmdrev_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRev.Click
         ' Both state fields are cleared, and the invoice number now in vochno is reloaded.
         CurRec = Nothing
