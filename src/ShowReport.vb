@@ -11,6 +11,6 @@ Public Class ShowReport
         CrystalReportViewer1.Dock = DockStyle.Fill
         Controls.Add(CrystalReportViewer1)
         Text = "Sales Slip"
-        WindowState = FormWindowState.Maximized
+        Size = New Size(1000, 600)
     End Sub
 End Class

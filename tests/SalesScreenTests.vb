@@ -34,13 +34,11 @@ Public Class SalesScreenTests
 
     <Fact>
     Public Sub OpeningListsLiveItemsAndFollowsAccessFlags()
-        Using s As New Screen("1101")
+        Using s As New Screen("0111")
             Dim items = s.Grid("DataGridView2").Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow)
             Assert.Equal({"APPLE JUICE", "BREAD", "CHEESE"}, items.Select(Function(r) r.Cells("description").Value.ToString()))
             Assert.Equal("Counter Sales @ TEST CO (TESTER) Ver. 1.0.0.0", s.Form.Text)
-            Assert.True(s.Button("cmdNew").Enabled)
-            Assert.False(s.Button("cmdDel").Enabled)
-            Assert.False(s.Button("cmdSav").Enabled)
+            Assert.Equal({False, False, True}, {s.Button("cmdNew").Enabled, s.Button("cmdSav").Enabled, s.Button("cmdNext").Enabled})
         End Using
     End Sub
 
@@ -172,10 +170,10 @@ Public Class SalesScreenTests
         Using s As New Screen()
             SaveBill(s, "500")
         End Using
-        Using s As New Screen(linkDoc:=yyMM & "0001")
+        Using s As New Screen("1101", yyMM & "0001")
             Assert.Equal({yyMM & "0001", "JOHN", "330"}, Boxes(s, "vochno", "prtyname", "tamount"))
             Assert.Equal({"250", "80"}, Column(s, "amount"))
-            Assert.True(s.Button("cmdEdt").Enabled)
+            Assert.Equal({True, False, True}, {s.Button("cmdEdt").Enabled, s.Button("cmdDel").Enabled, s.Button("cmdPrnt").Enabled})
         End Using
     End Sub
 
