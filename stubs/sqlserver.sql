@@ -10,3 +10,9 @@ create or replace function sqlserver_concat(text, text) returns text
     language sql immutable as 'select $1 || $2';
 drop operator if exists + (text, text);
 create operator + (leftarg = text, rightarg = text, function = sqlserver_concat);
+
+-- LIKE between texts compares without regard to case, as SQL Server's default collation does.
+create or replace function sqlserver_like(varchar, varchar) returns boolean
+    language sql immutable as 'select $1 ilike $2';
+drop operator if exists ~~ (varchar, varchar);
+create operator ~~ (leftarg = varchar, rightarg = varchar, function = sqlserver_like);

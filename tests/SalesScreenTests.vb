@@ -48,7 +48,7 @@ Public Class SalesScreenTests
             s.Click("cmdNew")
             Assert.Equal("**NEW**", s.Box("vochno").Text)
             s.EnterCode("11")
-            s.Box("finditemdesc").Text = "BRE"
+            s.Box("finditemdesc").Text = "bre"
             Screen.DoubleClick(s.Grid("DataGridView2"), 0)
             Assert.Equal({"000011", "000012"}, s.Lines.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("itemcodefmt").Value))
             Assert.Equal({"1", "2"}, Column(s, "tranno"))
