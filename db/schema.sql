@@ -58,7 +58,7 @@ create table glmast (
     footer3 varchar(200),
     footer4 varchar(200),
     footer5 varchar(200),
-    iscancel numeric not null default 0,
+    iscancel numeric,
     cancuser varchar(20),
     cancdate varchar(20),
     entruser varchar(20),

@@ -53,12 +53,16 @@ Public Module CommModule
     End Function
 
     ''' <summary>
-    ''' Runs a statement: "" on success, else the error's message.
+    ''' Runs a statement: "" on success, else the error's message. The values given are its
+    ''' parameters @p0, @p1, ...
     ''' </summary>
-    Public Function exec_sql(ByVal compType As String, ByVal connection As String, ByVal statement As String) As String
+    Public Function exec_sql(ByVal compType As String, ByVal connection As String, ByVal statement As String, ByVal ParamArray values() As Object) As String
         Try
             Using cn As New Npgsql.NpgsqlConnection(connection)
                 Using cmd As New Npgsql.NpgsqlCommand(statement, cn)
+                    For i As Integer = 0 To values.Length - 1
+                        cmd.Parameters.AddWithValue("p" & i, values(i))
+                    Next
                     cn.Open()
                     cmd.ExecuteNonQuery()
                 End Using

@@ -163,7 +163,7 @@ Partial Public Class POSUpdtSLSBAR
                     ' A null or zero iscancel counts as not cancelled. Any positive value shows
                     ' the cancelled marker, which ButtRefr then uses to block edit, cancel and
                     ' print.
-                    isCancel.Visible = IIf(IsDBNull(mTable.Rows(0).Item("iscancel")) = True, False, IIf(mTable.Rows(0).Item("iscancel") <= 0, False, True))
+                    isCancel.Visible = If(IsDBNull(mTable.Rows(0).Item("iscancel")) = True, False, If(mTable.Rows(0).Item("iscancel") <= 0, False, True))
                     vochno.Text = IIf(IsDBNull(mTable.Rows(0).Item("vochno")) = True, "", mTable.Rows(0).Item("vochno"))
                     vochdate.Value = CDate(Strings.Format(mTable.Rows(0).Item("vochdate"), sDtFormatMMM).ToString)
                     If IsDBNull(mTable.Rows(0).Item("discpct")) = True Then
@@ -362,14 +362,19 @@ Partial Public Class POSUpdtSLSBAR
             If retval = vbYes Then
                 misErrors = Empty : mErrMessage = ""
 
-                ' Cancelling marks stock rows (ictran), then ledger rows (gltran), then the header
-                ' (glmast). Each step runs only if the one before returned no error message. The
-                ' header, which drives the cancelled marker, is changed last.
+                ' Cancelling marks stock rows (ictran) and takes them out of the items' stock, then
+                ' marks ledger rows (gltran), then the header (glmast). Each step runs only if the
+                ' one before returned no error message, and all in one transaction, so a failed step
+                ' leaves none done. The header, which drives the cancelled marker, is changed last.
+                Dim scope As New Transactions.TransactionScope
                 mQuery = "Update ictran set "
                 mQuery = mQuery & "iscancel=1 "
                 mQuery = mQuery & "Where vochtype='" & Replace(vochtype.Text, "'", "''") & "' and " & _
                          "vochno='" & Replace(vochno.Text, "'", "''") & "' "
                 mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
+                If Len(Trim(mErrMessage)) <= 0 Then
+                    mErrMessage = RecalcCancelledStock()
+                End If
 
                 If Len(Trim(mErrMessage)) <= 0 Then
                     mQuery = "Update gltran set "
@@ -389,6 +394,8 @@ Partial Public Class POSUpdtSLSBAR
                     mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
 
                 End If
+                If Len(Trim(mErrMessage)) <= 0 Then scope.Complete()
+                scope.Dispose()
 
 
                 ' On failure the form stays on this bill and shows the message. On success it is

@@ -54,7 +54,7 @@ Partial Public Class POSUpdtSLSBAR
                 mQuery = mQuery + "iscancel,cancuser,cancdate,entruser,entrdate) "
                 mQuery = mQuery + "Values(" & Val(brancode.Text) & ",'" & SqlText(vochtype.Text) & "',"
                 mQuery = mQuery + "'" & SqlText(Trim(vochno.Text)) & "',"
-                mQuery = mQuery + "0,'','','" & SqlText(sUserId) & "','" & Format(Now, "yyyyMMdd hh:mm") & "'"
+                mQuery = mQuery + "0,'','','" & SqlText(sUserId) & "','" & Format(Now, "yyyyMMdd HH:mm") & "'"
                 mQuery = mQuery + ")"
                 mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
                 If Len(Trim(mErrMessage)) <= 0 Then
@@ -86,7 +86,7 @@ Partial Public Class POSUpdtSLSBAR
                 mQuery = mQuery & "netbal=" & Val(netbal.Text) & ","
                 mQuery = mQuery & "iscancel=0,cancuser='',cancdate=null,"
                 mQuery = mQuery & "updtuser='" & SqlText(sUserId) & "',"
-                mQuery = mQuery & "updtdate='" & Format(Now, "yyyy/MM/dd hh:mm") & "' "
+                mQuery = mQuery & "updtdate='" & Format(Now, "yyyy/MM/dd HH:mm") & "' "
                 mQuery = mQuery & "where vochtype='" & SqlText(vochtype.Text) & "' and vochno='" & SqlText(vochno.Text) & "' "
                 mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
                 If Len(Trim(mErrMessage)) = 0 Then
@@ -106,6 +106,10 @@ Partial Public Class POSUpdtSLSBAR
                     MsgBox(mErrMessage)
                     Exit Sub
                 End If
+            End If
+
+            If Len(Trim(mErrMessage)) <= 0 Then
+                mErrMessage = RecalcCancelledStock()
             End If
 
             vTranstartdrop = 0
@@ -207,16 +211,18 @@ Partial Public Class POSUpdtSLSBAR
                         mQuery = mQuery & "having sum(isnull(a.netamnt, 0) * a.drcrsign) <> 0 And sum(isnull(a.qty, 0) * a.drcrsign) <> 0 "
                         mQuery = mQuery & ") where itemcodefmt='" & SqlText(DataGridView1.Rows(cntRow).Cells("itemcodefmt").Value) & "' "
                         mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
+                        If Len(Trim(mErrMessage)) > 0 Then misErrors = misErrors + 1 : MsgBox(mErrMessage) : Exit Sub
 
                         '‘update stock position
                         mQuery = "update icitems set stockpos="
-                        ' Stock is the signed quantity total over all stock-moving lines of the
-                        ' item, recomputed from scratch after each line.
+                        ' Stock is the signed quantity total over all live stock-moving lines of
+                        ' the item, recomputed from scratch after each line.
                         mQuery = mQuery & "(select sum(isnull(a.qty,0)*a.drcrsign) "
                         mQuery = mQuery & "from ictran a "
-                        mQuery = mQuery & "where a.itemcodefmt = ICItems.itemcodefmt and a.stcktran>=1 "
+                        mQuery = mQuery & "where a.itemcodefmt = ICItems.itemcodefmt and a.stcktran>=1 and (a.iscancel is null or a.iscancel<=0) "
                         mQuery = mQuery & ") where itemcodefmt='" & SqlText(DataGridView1.Rows(cntRow).Cells("itemcodefmt").Value) & "' "
                         mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
+                        If Len(Trim(mErrMessage)) > 0 Then misErrors = misErrors + 1 : MsgBox(mErrMessage) : Exit Sub
 
                     End If
 
@@ -401,7 +407,7 @@ Partial Public Class POSUpdtSLSBAR
                 ' the item's control record. Because the joins are left joins, an item or control
                 ' record that is missing or cancelled yields a null account and description, not a
                 ' dropped row.
-                mQuery = mQuery + "select b.vochtype,b.vochno,b.vochdate,2,"
+                mQuery = mQuery + "select b.vochtype,b.vochno,b.vochdate," & mtranno - 1 & "+b.tranno,"
                 mQuery = mQuery + "d.salecode,b.vochtype+b.vochno,'TO RECORD SALES '+b.itemcodefmt+' - '+c.itemdesc,"
                 mQuery = mQuery + "(isnull(b.netamnt,0)),'C',0 "
                 mQuery = mQuery + "From ictran b "
@@ -426,7 +432,7 @@ Partial Public Class POSUpdtSLSBAR
             If Len(Trim(mErrMessage)) <= 0 Then
                 ' This removes the ledger rows left over from the previous save.
                 mQuery = "Delete From gltran Where iscancel=1 and vochtype='" & SqlText(vochtype.Text) & "' and vochno='" & SqlText(vochno.Text) & "' "
-                txtMessage.Text = exec_sql(dsnCompType, dsnCompStr, mQuery)
+                mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
                 If Len(Trim(mErrMessage)) = 0 Then
                 Else
                     misErrors = misErrors + 1
@@ -446,6 +452,7 @@ Partial Public Class POSUpdtSLSBAR
                 Else
                     misErrors = misErrors + 1
                     MsgBox(mErrMessage)
+                    Exit Sub
                 End If
             Else
                 mQuery = "update ictran set discpct=0,discamnt=0 Where vochtype='" & SqlText(vochtype.Text) & "' and vochno='" & SqlText(vochno.Text) & "' "
@@ -454,6 +461,7 @@ Partial Public Class POSUpdtSLSBAR
                 Else
                     misErrors = misErrors + 1
                     MsgBox(mErrMessage)
+                    Exit Sub
                 End If
             End If
 
@@ -508,6 +516,16 @@ Partial Public Class POSUpdtSLSBAR
         End If
 
     End Sub
+
+    ''' <summary>
+    ''' Recomputes the stock of the items of this invoice's lines that are marked cancelled, as the
+    ''' total of their live stock-moving lines.
+    ''' </summary>
+    Private Function RecalcCancelledStock() As String
+        Return exec_sql(dsnCompType, dsnCompStr, "update icitems set stockpos=(select sum(isnull(a.qty,0)*a.drcrsign) from ictran a " &
+            "where a.itemcodefmt = ICItems.itemcodefmt and a.stcktran>=1 and (a.iscancel is null or a.iscancel<=0)) " &
+            "where itemcodefmt in (select itemcodefmt from ictran where iscancel=1 and vochtype=@p0 and vochno=@p1)", vochtype.Text, vochno.Text)
+    End Function
 
     ''' <summary>
     ''' This doubles single quotes so the value can sit inside a SQL string literal. A Nothing or

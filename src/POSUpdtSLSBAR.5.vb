@@ -86,6 +86,8 @@ Partial Public Class POSUpdtSLSBAR
                 .CrystalReportViewer1.PrintReport()
             End If
         End With
+        mReport.Dispose()
+        crRpt.Dispose()
     End Sub
 
 

@@ -29,7 +29,7 @@ Public Class RuleTests
             s.Box("cardrec").Text = "297"
             s.Click("cmdSav", "No")
             Assert.Equal({"1 25 225", "2 8 72"}, Screen.Table("select tranno,discamnt,netamnt from ictran where vochtype='POS' order by tranno"))
-            Assert.Equal({"1 0302050002 297 D", "2 0401010001 33 D", "2 0501010001 250 C", "2 0501010001 80 C"},
+            Assert.Equal({"1 0302050002 297 D", "2 0401010001 33 D", "1001 0501010001 250 C", "1002 0501010001 80 C"},
                          Screen.Table("select tranno,acctcode,amount,drcrtype from gltran order by tranno,acctcode,amount desc"))
         End Using
     End Sub

@@ -69,7 +69,7 @@ Public Class SalesScreenTests
             Assert.Equal({"1 000011 11 1 250 250 250 -1 -1 250 -250 0", "2 000012 12 1 80 80 80 -1 -1 80 -80 0"},
                          Screen.Table("select tranno,itemcodefmt,itemcode,qty,rate,amount,netamnt,drcrsign,costqty,costrate,costamnt,iscancel from ictran where vochtype='POS' order by tranno"))
             Assert.Equal({"1 0302020001 TO RECORD CASH RECEIPTS 500 D", "2 0302020001 TO RECORD CASH RETURNED -170 C",
-                          "2 0501010001 TO RECORD SALES 000011 - APPLE JUICE 250 C", "2 0501010001 TO RECORD SALES 000012 - BREAD 80 C"},
+                          "1001 0501010001 TO RECORD SALES 000011 - APPLE JUICE 250 C", "1002 0501010001 TO RECORD SALES 000012 - BREAD 80 C"},
                          Screen.Table("select tranno,acctcode,remarks,amount,drcrtype from gltran where iscancel=0 order by tranno,remarks"))
             Assert.Equal({"000011 9 200", "000012 19 60"}, Screen.Table("select itemcodefmt,stockpos,costrate from icitems where itemcodefmt in ('000011','000012') order by 1"))
 
@@ -97,21 +97,21 @@ Public Class SalesScreenTests
         Using s As New Screen()
             SaveBill(s, "500")
             s.Click("cmdEdt")
-            s.EditCell(0, "qty", "2")
-            s.Lines.CurrentCell = s.Lines.Rows(1).Cells("qty")
+            s.Lines.CurrentCell = s.Lines.Rows(0).Cells("qty")
             CType(s.Form.Controls.Find("BDel", True)(0), Windows.Forms.Button).PerformClick()
-            Assert.Equal({"500", "0", "0"}, Boxes(s, "tamount", "cashret", "netbal"))
+            s.EditCell(0, "qty", "2")
+            Assert.Equal({"160", "-340", "0"}, Boxes(s, "tamount", "cashret", "netbal"))
             s.Click("cmdSav", "No")
-            Assert.Equal({"1 000011 2 500 0"}, Screen.Table("select tranno,itemcodefmt,qty,amount,iscancel from ictran where vochtype='POS'"))
-            Assert.Equal({"1 500 D", "2 500 C"}, Screen.Table("select tranno,amount,drcrtype from gltran order by tranno"))
-            Assert.Equal({"000011 8"}, Screen.Table("select itemcodefmt,stockpos from icitems where itemcodefmt='000011'"))
+            Assert.Equal({"1 000012 2 160 0"}, Screen.Table("select tranno,itemcodefmt,qty,amount,iscancel from ictran where vochtype='POS'"))
+            Assert.Equal({"1 500 D", "2 -340 C", "1001 160 C"}, Screen.Table("select tranno,amount,drcrtype from gltran order by tranno"))
+            Assert.Equal({"000011 10", "000012 18"}, Screen.Table("select itemcodefmt,stockpos from icitems where itemcodefmt in ('000011','000012') order by 1"))
 
             s.Click("cmdEdt")
             s.EditCell(0, "qty", "5")
-            Assert.Equal("1250", s.Box("tamount").Text)
+            Assert.Equal("400", s.Box("tamount").Text)
             s.Click("cmdRev")
             Assert.Equal({"2"}, Column(s, "qty"))
-            Assert.Equal("500", s.Box("tamount").Text)
+            Assert.Equal("160", s.Box("tamount").Text)
             Assert.False(s.Button("cmdSav").Enabled)
         End Using
     End Sub
@@ -120,8 +120,13 @@ Public Class SalesScreenTests
     Public Sub CancellingMarksTheBillAndLocksIt()
         Using s As New Screen()
             SaveBill(s, "500")
+            Assert.Equal("", exec_sql("", Screen.Connection, "alter table glmast add constraint open_only check (iscancel<=0)"))
+            Assert.StartsWith("Cancellation Failed", s.Click("cmdDel", "Yes", "OK")(1))
+            Assert.Equal({"0 0 0"}, Screen.Table("select (select max(iscancel) from ictran where vochtype='POS'),(select max(iscancel) from gltran),iscancel from glmast"))
+            Assert.Equal("", exec_sql("", Screen.Connection, "alter table glmast drop constraint open_only"))
             Assert.Equal({"Are You Sure, Cancel this document ?", "Document Cancelled Seccessfully!"}, s.Click("cmdDel", "Yes", "OK"))
             Assert.Equal({"1 1 1 TESTER"}, Screen.Table("select (select max(iscancel) from ictran where vochtype='POS'),(select min(iscancel) from gltran),iscancel,cancuser from glmast"))
+            Assert.Equal({"10", "20"}, Screen.Table("select stockpos from icitems where itemcodefmt in ('000011','000012') order by 1"))
             s.Click("cmdNext")
             Assert.Equal(yyMM & "0001", s.Box("vochno").Text)
             Assert.True(s.Form.Controls.Find("isCancel", True)(0).Visible)
@@ -170,6 +175,7 @@ Public Class SalesScreenTests
         Using s As New Screen()
             SaveBill(s, "500")
         End Using
+        Assert.Equal("", exec_sql("", Screen.Connection, "update glmast set iscancel=null"))
         Using s As New Screen("1101", yyMM & "0001")
             Assert.Equal({yyMM & "0001", "JOHN", "330"}, Boxes(s, "vochno", "prtyname", "tamount"))
             Assert.Equal({"250", "80"}, Column(s, "amount"))
@@ -190,9 +196,9 @@ Public Class SalesScreenTests
                 Console.SetOut(output)
             End Try
             seen.AddRange(s.Click("cmdInvcsPict"))
-            Assert.Equal(3, seen.Count)
+            Assert.Equal(5, seen.Count)
             Assert.Equal(printed.ToString(), seen(1))
-            Assert.Equal(seen(1), seen(2))
+            Assert.Equal({"closed", seen(1), "closed"}, seen.Skip(2))
             Dim lines = seen(1).Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
             Assert.Equal(10, lines.Length)
             Assert.Contains(vbTab & "APPLE JUICE" & vbTab, lines(1))

@@ -73,7 +73,8 @@ Public Class Screen
     ''' <summary>
     ''' Runs an action while answering each dialog it opens: a message box by the next of the
     ''' answers (a button's text), any other window by the next answer given as an Action(Of Form),
-    ''' and a report preview by closing it. Returns the message texts and report texts seen.
+    ''' and a report preview by closing it. Returns the message texts and report texts seen, and
+    ''' "closed" when a preview is disposed.
     ''' </summary>
     Public Shared Function Answering(ByVal action As Action, ByVal ParamArray answers() As Object) As List(Of String)
         Dim seen As New List(Of String)
@@ -87,6 +88,7 @@ Public Class Screen
                     handled.Add(dialog)
                     If TypeOf dialog Is ShowReport Then
                         seen.Add(dialog.Controls(0).Text)
+                        AddHandler dialog.Disposed, Sub() seen.Add("closed")
                         dialog.Close()
                     ElseIf dialog.GetType.Name = "MessageBoxForm" Then
                         seen.Add(dialog.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog))
