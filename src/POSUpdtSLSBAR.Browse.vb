@@ -50,7 +50,7 @@ Partial Public Class POSUpdtSLSBAR
         End If
 
     End Function
-    Private Sub OEUpdtSLS_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub POSUpdtSLSBAR_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim nVersion As String = "", mFile As String
         Dim fi As Object
 

@@ -54,7 +54,7 @@ Partial Public Class POSUpdtSLSBAR
     Private Sub cmdext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExt.Click
         Me.Close()
     End Sub
-    Private Sub OEUpdtSLS_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub POSUpdtSLSBAR_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         On Error Resume Next
         On Error GoTo 0
     End Sub
