@@ -16,7 +16,7 @@ Partial Public Class POSUpdtSLSBAR
 
         ' ------------------------------------------ Enter Is Tab
         If keyPressed = Keys.Enter Then
-            nextctrl = Me.ActiveControl.GetType.Name.Trim.ToString.ToUpper
+            nextctrl = Me.ActiveControl.GetType.Name.Trim.ToUpper
 
             If nextctrl = "NumericUpDown".ToUpper Then
                 SendKeys.Send("{tab}")
@@ -165,7 +165,7 @@ Partial Public Class POSUpdtSLSBAR
                     ' print.
                     isCancel.Visible = If(IsDBNull(mTable.Rows(0).Item("iscancel")) = True, False, If(mTable.Rows(0).Item("iscancel") <= 0, False, True))
                     vochno.Text = IIf(IsDBNull(mTable.Rows(0).Item("vochno")) = True, "", mTable.Rows(0).Item("vochno"))
-                    vochdate.Value = CDate(Strings.Format(mTable.Rows(0).Item("vochdate"), sDtFormatMMM).ToString)
+                    vochdate.Value = CDate(Strings.Format(mTable.Rows(0).Item("vochdate"), sDtFormatMMM))
                     If IsDBNull(mTable.Rows(0).Item("discpct")) = True Then
                         discpct.Text = 0
                     Else

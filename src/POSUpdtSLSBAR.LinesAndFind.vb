@@ -427,8 +427,6 @@ Partial Public Class POSUpdtSLSBAR
         If Len(Trim(findvochno.Text)) > 0 Then mFindQuery += "and a.vochno like '%" & SqlText(Trim(findvochno.Text)) & "%' "
         mFindQuery += "order by a.vochdate desc,a.vochno desc "
 
-        ' This empty table is replaced by the query result on the next line.
-        dtFindHelpData = New DataTable("FindHelpData")
         dtFindHelpData = getdata(dsnCompType, dsnCompStr, mFindQuery)
         FindGrid.DataSource = dtFindHelpData.DefaultView
     End Sub

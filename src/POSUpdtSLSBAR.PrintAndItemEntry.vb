@@ -46,8 +46,7 @@ Partial Public Class POSUpdtSLSBAR
         mQuery = mQuery & "and a.vochtype='" & SqlText(vochtype.Text) & "' "
         mQuery = mQuery & "and a.vochno='" & SqlText(vochno.Text) & "' "
 
-        Dim RptTable As New DataTable("RptTable")
-        ' The table created above is replaced by the result of getdata.
+        Dim RptTable As DataTable
         RptTable = getdata(dsnCompType, dsnCompStr, mQuery)
         ' With no matching rows the cursor is restored and no report object is built.
         If RptTable.Rows.Count <= 0 Then
@@ -56,9 +55,6 @@ Partial Public Class POSUpdtSLSBAR
             Exit Sub
         End If
         Cursor = Cursors.Default
-        Dim odblDiscPC As Double = 0.0
-        Dim odblTDiscPC As Double = 0.0
-        odblDiscPC = Math.Round(odblDiscPC, 2)
 
         Dim crRpt As New POSPrPOSInv
         crRpt.SetDataSource(RptTable)

@@ -8,8 +8,7 @@ Partial Public Class POSUpdtSLSBAR
     Inherits System.Windows.Forms.Form
 
     Private Sub cmdsav_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSav.Click
-        Dim vTranstartdrop As Double
-        Dim result As VariantType
+        Dim result As MsgBoxResult
         Dim cntRow As Integer
 
         ' The time shown and stored is the moment of saving, not of entry.
@@ -67,7 +66,7 @@ Partial Public Class POSUpdtSLSBAR
 
             If Len(Trim(mErrMessage)) <= 0 Then
                 mQuery = "Update glmast Set "
-                mQuery = mQuery & "vochdate='" & Format(vochdate.Value, "yyyy/MM/dd").ToString() & "',"
+                mQuery = mQuery & "vochdate='" & Format(vochdate.Value, "yyyy/MM/dd") & "',"
                 ' Apostrophes are removed rather than doubled, so a name typed as O'Neil is stored
                 ' as ONeil.
                 mQuery = mQuery & "prtyname='" & Trim(Replace(prtyname.Text, "'", "")) & "',"
@@ -76,7 +75,7 @@ Partial Public Class POSUpdtSLSBAR
                 mQuery = mQuery & "corrcode='0302020001',"
                 mQuery = mQuery & "vochtime='" & SqlText(vochtime.Text) & "',"
                 mQuery = mQuery & "slsrefno='" & SqlText(vochno.Text) & "',"
-                mQuery = mQuery & "refdate='" & Format(vochdate.Value, "yyyy/MM/dd").ToString() & "',"
+                mQuery = mQuery & "refdate='" & Format(vochdate.Value, "yyyy/MM/dd") & "',"
                 mQuery = mQuery & "discpct=" & Val(discpct.Text) & ",tdiscamnt=" & Val(tdiscamnt.Text) & ","
                 mQuery = mQuery & "staxpct=0,tstaxamnt=0,"
                 mQuery = mQuery & "tamount=" & Val(tamount.Text) & ",tnetamnt=" & Val(tnetamnt.Text) & ","
@@ -112,7 +111,6 @@ Partial Public Class POSUpdtSLSBAR
                 mErrMessage = RecalcCancelledStock()
             End If
 
-            vTranstartdrop = 0
             If Len(Trim(mErrMessage)) <= 0 Then
                 mtranno = 0
                 For cntRow = 0 To DataGridView1.Rows.Count - 1
@@ -132,7 +130,7 @@ Partial Public Class POSUpdtSLSBAR
 
                             mQuery = "Insert Into ictran(vochtype,vochno,vochdate,tranno,iscancel) "
                             mQuery = mQuery + "Values('" & SqlText(vochtype.Text) & "','" & SqlText(vochno.Text) & "',"
-                            mQuery = mQuery + "'" & Format(vochdate.Value, "yyyy/MM/dd").ToString() & "',"
+                            mQuery = mQuery + "'" & Format(vochdate.Value, "yyyy/MM/dd") & "',"
                             mQuery = mQuery & mtranno & ","
                             mQuery = mQuery + "0)"
                             mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
@@ -147,7 +145,7 @@ Partial Public Class POSUpdtSLSBAR
 
                         '‘update item details
                         mQuery = "update ictran set "
-                        mQuery = mQuery & "vochdate='" & Format(vochdate.Value, "yyyy/MM/dd").ToString() & "',"
+                        mQuery = mQuery & "vochdate='" & Format(vochdate.Value, "yyyy/MM/dd") & "',"
                         mQuery = mQuery & "slsrefno='" & SqlText(vochno.Text) & "',"
                         ' Val keeps only the leading number of the formatted code, so "00123-A"
                         ' gives 123. The full text goes into itemcodefmt.
@@ -169,16 +167,16 @@ Partial Public Class POSUpdtSLSBAR
                         mQuery = mQuery & "netamnt=" & Val(DataGridView1.Rows(cntRow).Cells("AMOUNT").Value) & ","
                         mQuery = mQuery & "commpct=0,"
                         mQuery = mQuery & "commamnt=0,"
-                        mQuery = mQuery & "vochtypeno=" & 22 & ","
+                        mQuery = mQuery & "vochtypeno=22,"
                         mQuery = mQuery & "drcrtype='C',"
                         ' A sign of -1 makes this line reduce stock in the sum below. With stock
                         ' 10, selling 3 adds -3 and leaves 7.
-                        mQuery = mQuery & "drcrsign=" & -1 & ","
-                        mQuery = mQuery & "drqty=" & 0 & ","
+                        mQuery = mQuery & "drcrsign=-1,"
+                        mQuery = mQuery & "drqty=0,"
                         mQuery = mQuery & "crqty=" & Val(DataGridView1.Rows(cntRow).Cells("qty").Value) & ","
-                        mQuery = mQuery & "dramount=" & 0 & ","
+                        mQuery = mQuery & "dramount=0,"
                         mQuery = mQuery & "cramount=" & Val(DataGridView1.Rows(cntRow).Cells("AMOUNT").Value) & ","
-                        mQuery = mQuery & "stcktran=" & 1 & ","
+                        mQuery = mQuery & "stcktran=1,"
                         mQuery = mQuery & "calccost=1,"
                         ' Cost fields are negative because a sale takes stock out. For amount 250
                         ' and qty 3, costqty is -3, costrate is 83.3333 and costamnt is -250.
@@ -273,7 +271,6 @@ Partial Public Class POSUpdtSLSBAR
                 End If
             End If
             '------------------------------------------------------------------------------
-            Dim mtitle As String = "COUNTER SALES"
             '-----------------This is being entered in gltran table - 03/01/2006---------
 
             mtranno = 0
@@ -285,7 +282,7 @@ Partial Public Class POSUpdtSLSBAR
                 mQuery = "Insert Into gltran(vochtype,vochno,vochdate,tranno,"
                 mQuery = mQuery + "acctcode,refno,remarks,amount,drcrtype,iscancel) "
                 mQuery = mQuery + "Values('" & SqlText(vochtype.Text) & "','" & SqlText(vochno.Text) & "',"
-                mQuery = mQuery + "'" & Format(vochdate.Value, "yyyy/MM/dd").ToString() & "',"
+                mQuery = mQuery + "'" & Format(vochdate.Value, "yyyy/MM/dd") & "',"
                 mQuery = mQuery & mtranno & ","
                 ' Cash received, cash returned and balance dues all post to this one account,
                 ' which is also stored as corrcode on the header.
@@ -308,7 +305,7 @@ Partial Public Class POSUpdtSLSBAR
                 mQuery = "Insert Into gltran(vochtype,vochno,vochdate,tranno,"
                 mQuery = mQuery + "acctcode,refno,remarks,amount,drcrtype,iscancel) "
                 mQuery = mQuery + "Values('" & SqlText(vochtype.Text) & "','" & SqlText(vochno.Text) & "',"
-                mQuery = mQuery + "'" & Format(vochdate.Value, "yyyy/MM/dd").ToString() & "',"
+                mQuery = mQuery + "'" & Format(vochdate.Value, "yyyy/MM/dd") & "',"
                 mQuery = mQuery & mtranno & ","
                 mQuery = mQuery + "'0302020001',"
                 mQuery = mQuery + "'" & SqlText(vochtype.Text) & SqlText(vochno.Text) & "','TO RECORD CASH RETURNED',"
@@ -330,7 +327,7 @@ Partial Public Class POSUpdtSLSBAR
                 mQuery = "Insert Into gltran(vochtype,vochno,vochdate,tranno,"
                 mQuery = mQuery + "acctcode,refno,remarks,amount,drcrtype,iscancel) "
                 mQuery = mQuery + "Values('" & SqlText(vochtype.Text) & "','" & SqlText(vochno.Text) & "',"
-                mQuery = mQuery + "'" & Format(vochdate.Value, "yyyy/MM/dd").ToString() & "',"
+                mQuery = mQuery + "'" & Format(vochdate.Value, "yyyy/MM/dd") & "',"
                 mQuery = mQuery & mtranno & ","
                 mQuery = mQuery + "'0302050002',"
                 mQuery = mQuery + "'" & SqlText(vochtype.Text) & SqlText(vochno.Text) & "','TO RECORD COLLECTION AGAINST CREDIT CARD',"
@@ -353,7 +350,7 @@ Partial Public Class POSUpdtSLSBAR
                 mQuery = "Insert Into gltran(vochtype,vochno,vochdate,tranno,"
                 mQuery = mQuery + "acctcode,refno,remarks,amount,drcrtype,iscancel) "
                 mQuery = mQuery + "Values('" & SqlText(vochtype.Text) & "','" & SqlText(vochno.Text) & "',"
-                mQuery = mQuery + "'" & Format(vochdate.Value, "yyyy/MM/dd").ToString() & "',"
+                mQuery = mQuery + "'" & Format(vochdate.Value, "yyyy/MM/dd") & "',"
                 mQuery = mQuery & mtranno & ","
                 '//change on 08-11-2004
                 mQuery = mQuery + "'0302020001',"
@@ -377,7 +374,7 @@ Partial Public Class POSUpdtSLSBAR
                 mQuery = "Insert Into gltran(vochtype,vochno,vochdate,tranno,"
                 mQuery = mQuery + "acctcode,refno,remarks,amount,drcrtype,iscancel) "
                 mQuery = mQuery + "Values('" & SqlText(vochtype.Text) & "','" & SqlText(vochno.Text) & "',"
-                mQuery = mQuery + "'" & Format(vochdate.Value, "yyyy/MM/dd").ToString() & "',"
+                mQuery = mQuery + "'" & Format(vochdate.Value, "yyyy/MM/dd") & "',"
                 mQuery = mQuery & mtranno & ","
                 mQuery = mQuery + "'0401010001',"
                 mQuery = mQuery + "'" & SqlText(vochtype.Text) & SqlText(vochno.Text) & "','SALES DISCOUNT',"
