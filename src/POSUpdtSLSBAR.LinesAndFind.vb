@@ -281,7 +281,7 @@ Partial Public Class POSUpdtSLSBAR
         ' AddMode is a VariantType enum, and Nothing makes it 0. Every navigation path clears it,
         ' so grid edits change nothing and totals are not refreshed until AddMode is set to 1 or
         ' more.
-        If AddMode >= 1 Then
+        If AddMode >= vbNull Then
             If Not DataGridView1.ReadOnly And DataGridView1.RowCount > 0 Then
                 txtMessage.Text = " "
                 With DataGridView1

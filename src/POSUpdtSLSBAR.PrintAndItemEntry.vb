@@ -91,7 +91,7 @@ Partial Public Class POSUpdtSLSBAR
     ''' Adds the double-clicked item as a new line with quantity 1.
     ''' </summary>
     Private Sub DataGridView2_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView2.CellDoubleClick
-        If AddMode < 1 Then Exit Sub
+        If AddMode < vbNull Then Exit Sub
         ' A RowIndex of -1 is the header row, so header double-clicks are ignored.
         If DataGridView2.Rows.Count > 0 And e.RowIndex >= 0 Then
             Dim sno As Integer = 0
@@ -164,17 +164,17 @@ Partial Public Class POSUpdtSLSBAR
     ''' Each payment or discount edit in add mode recalculates the totals straight away.
     ''' </summary>
     Private Sub cashrec_TextChanged(sender As Object, e As EventArgs) Handles cashrec.TextChanged
-        If AddMode < 1 Then Exit Sub
+        If AddMode < vbNull Then Exit Sub
         RefrTotal()
     End Sub
 
     Private Sub discpct_TextChanged(sender As Object, e As EventArgs) Handles discpct.TextChanged
-        If AddMode < 1 Then Exit Sub
+        If AddMode < vbNull Then Exit Sub
         RefrTotal()
     End Sub
 
     Private Sub cardrec_TextChanged(sender As Object, e As EventArgs) Handles cardrec.TextChanged
-        If AddMode < 1 Then Exit Sub
+        If AddMode < vbNull Then Exit Sub
         RefrTotal()
     End Sub
 
