@@ -4,15 +4,6 @@ Partial Public Class POSUpdtSLSBAR
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Doubles each single quote so that a quote inside a value stays inside the SQL literal. For
-    ''' example, it's becomes it''s. Only the quoted string values go through this; the numeric item
-    ''' code goes through Val instead.
-    ''' </summary>
-    Private Function SqlText(ByVal value As String) As String
-        Return Replace(value, "'", "''")
-    End Function
-
-    ''' <summary>
     ''' Builds the invoice from the stored sale named by vochtype and vochno, not from the grid on
     ''' screen. A destout of 1 previews the invoice in a modal viewer; any other value prints it
     ''' directly.
