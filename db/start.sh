@@ -14,7 +14,13 @@ if [ ! -s "$data/PG_VERSION" ]; then
     [ "$(id -u)" = 0 ] && chown postgres "$data"
     as_owner "$bin/initdb" -D "$data" -U postgres -A trust -E UTF8 --locale=C >/dev/null
 fi
-if ! as_owner "$bin/pg_ctl" -D "$data" status >/dev/null 2>&1; then
+if ! "$bin/pg_isready" -q -h localhost -p "$port"; then
+    # A machine that stopped with the server up leaves lock files naming a pid that may now be another
+    # process, even another server's; the server would then not start.
+    pid=$(head -n 1 "$data/postmaster.pid" 2>/dev/null || true)
+    if [ -n "$pid" ] && ! grep -qaF -- "$data" "/proc/$pid/cmdline" 2>/dev/null; then
+        rm -f "$data/postmaster.pid" "/tmp/.s.PGSQL.$port.lock"
+    fi
     as_owner "$bin/pg_ctl" -D "$data" -w -l "$data/server.log" \
         -o "-p $port -k /tmp -c listen_addresses=localhost" start >/dev/null
 fi
